@@ -32,6 +32,8 @@ Public Class DocumentAPIServiceWebConnector
     Public Overrides Sub Disconnect()
         ' Does nothing when Connect never ran.
         If _documentWebAPIService IsNot Nothing Then
+            ' A faulted client cannot be closed; Abort releases it.
+            If _documentWebAPIService.State = CommunicationState.Faulted Then _documentWebAPIService.Abort()
             _documentWebAPIService.Close()
             Dim proxy As Global.System.ServiceModel.IClientChannel = _documentWebAPIService.InnerChannel
             CType(proxy, Global.System.ServiceModel.ICommunicationObject).Close()
