@@ -35,8 +35,8 @@ Public Class DocumentAPIServiceWebConnector
             ' A faulted client cannot be closed; Abort releases it.
             If _documentWebAPIService.State = CommunicationState.Faulted Then _documentWebAPIService.Abort()
             _documentWebAPIService.Close()
-            Dim proxy As Global.System.ServiceModel.IClientChannel = _documentWebAPIService.InnerChannel
-            CType(proxy, Global.System.ServiceModel.ICommunicationObject).Close()
+            Dim proxy As IClientChannel = _documentWebAPIService.InnerChannel
+            proxy.Close()
             proxy.Dispose()
         End If
     End Sub
